@@ -25,8 +25,8 @@ Public Class VBprog01
             szerszam = Val(Replace(Input1.Text, ",", "."))
             LabelAtm.Text = szerszam
             FileOpen(filenev_kimenet, Filenev, OpenMode.Input)
-            Z_iras = LineInput(filenev_kimenet)
-            Z_iras_ell = LineInput(filenev_kimenet)
+            Z_iras = If(EOF(filenev_kimenet), Nothing, LineInput(filenev_kimenet))
+            Z_iras_ell = If(EOF(filenev_kimenet), Nothing, LineInput(filenev_kimenet))
             While Not EOF(filenev_kimenet)
                 Dim Z_iras_kov = LineInput(filenev_kimenet)
                 ' A three-line window: a G01 cut, then a G00 Z lift, then a G00 X rapid that must
@@ -54,10 +54,10 @@ Public Class VBprog01
                         Z_iras_ell = "G01 X" & Mid(Z_iras_kov, 6, Len(Z_iras_kov) - 5)
                         btrw.WriteLine(Z_iras_ell)
                         ' The line after the rapid is discarded, and the window restarts on the
-                        ' two lines that follow it.
-                        Z_iras = LineInput(filenev_kimenet)
-                        Z_iras = LineInput(filenev_kimenet)
-                        Z_iras_ell = LineInput(filenev_kimenet)
+                        ' two lines that follow it, as far as the file goes.
+                        If Not EOF(filenev_kimenet) Then Z_iras = LineInput(filenev_kimenet)
+                        Z_iras = If(EOF(filenev_kimenet), Nothing, LineInput(filenev_kimenet))
+                        Z_iras_ell = If(EOF(filenev_kimenet), Nothing, LineInput(filenev_kimenet))
                         Sorok_Z_del = Sorok_Z_del + 1
                     Else
                         btrw.WriteLine(Z_iras)
@@ -72,9 +72,9 @@ Public Class VBprog01
                 LabelZem.Text = Sorok_Z : LabelZdel.Text = Sorok_Z_del
             End While
 
-            ' The window still holds two lines that were never written.
-            btrw.WriteLine(Z_iras)
-            btrw.WriteLine(Z_iras_ell)
+            ' The window still holds the lines that were never written, up to two.
+            If Z_iras IsNot Nothing Then btrw.WriteLine(Z_iras)
+            If Z_iras_ell IsNot Nothing Then btrw.WriteLine(Z_iras_ell)
 
             FileClose(filenev_kimenet)
             btrw.Close()

@@ -58,12 +58,12 @@ Public Class VBprog01Tests
 
             urlap.Input1.Text = "0,2"
             urlap.cmdOlvas.PerformClick()
-            Assert.Equal({"G21", "G00 Z2.0000", "G00 X1.0000Y1.0000", "G01 Z-0.1000",
-                          "G01 X2.0000Y1.0000", "G01 X2.0000Y1.0000",
-                          "G01 X3.0000Y1.0000", "G01 X3.1500Y1.2000",
-                          "G01 X4.0000Y1.2000", "G00 Z2.0000", "G00 X5.0000Y1.2000", "G01 Z-0.1000",
-                          "G01 X6.0000Y1.2000", "G00 Z2.0000", "M05"},
-                         File.ReadAllLines(Path.Combine(Mappa, "board_JAV.gcode")))
+            Dim javitott = {"G21", "G00 Z2.0000", "G00 X1.0000Y1.0000", "G01 Z-0.1000",
+                            "G01 X2.0000Y1.0000", "G01 X2.0000Y1.0000",
+                            "G01 X3.0000Y1.0000", "G01 X3.1500Y1.2000",
+                            "G01 X4.0000Y1.2000", "G00 Z2.0000", "G00 X5.0000Y1.2000", "G01 Z-0.1000",
+                            "G01 X6.0000Y1.2000", "G00 Z2.0000", "M05"}
+            Assert.Equal(javitott, File.ReadAllLines(Path.Combine(Mappa, "board_JAV.gcode")))
             Assert.Equal({"3", "2", CStr(0.2)}, {urlap.LabelZem.Text, urlap.LabelZdel.Text, urlap.LabelAtm.Text})
 
             ' An empty diameter is 0: only the rapid of zero length is joined.
@@ -72,6 +72,14 @@ Public Class VBprog01Tests
             Dim varott = sorok.Take(5).Concat({"G01 X2.0000Y1.0000"}).Concat(sorok.Skip(8)).ToArray()
             Assert.Equal(varott, File.ReadAllLines(Path.Combine(Mappa, "board_JAV.gcode")))
             Assert.Equal({"3", "1", "0"}, {urlap.LabelZem.Text, urlap.LabelZdel.Text, urlap.LabelAtm.Text})
+
+            ' A file that ends on the line after a joined rapid: that line goes, and nothing is read
+            ' past the end.
+            urlap.Input1.Text = "0,2"
+            File.WriteAllLines(filenev, sorok.Take(12))
+            urlap.cmdOlvas.PerformClick()
+            Assert.Equal(javitott.Take(8), File.ReadAllLines(Path.Combine(Mappa, "board_JAV.gcode")))
+            Assert.Equal({"2", "2"}, {urlap.LabelZem.Text, urlap.LabelZdel.Text})
         End Using
     End Sub
 
