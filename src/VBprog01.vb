@@ -13,9 +13,9 @@ Public Class VBprog01
         Dim szerszam As Double
         Dim Z_iras, Z_iras_ell As String
         Dim btrw As StreamWriter
-        Dim filenev_kimenet As Integer
+        Dim fileszam_bemenet As Integer
         If My.Computer.FileSystem.FileExists(Filenev) Then
-            filenev_kimenet = FreeFile()
+            fileszam_bemenet = FreeFile()
             btrw = My.Computer.FileSystem.OpenTextFileWriter(Filenev_iras, False, New System.Text.UTF8Encoding(False))
             Sorok_Z = 0
             Sorok_Z_del = 0
@@ -24,11 +24,11 @@ Public Class VBprog01
             ' zero distance are joined.
             szerszam = Val(Replace(Input1.Text, ",", "."))
             LabelAtm.Text = szerszam
-            FileOpen(filenev_kimenet, Filenev, OpenMode.Input)
-            Z_iras = If(EOF(filenev_kimenet), Nothing, LineInput(filenev_kimenet))
-            Z_iras_ell = If(EOF(filenev_kimenet), Nothing, LineInput(filenev_kimenet))
-            While Not EOF(filenev_kimenet)
-                Dim Z_iras_kov = LineInput(filenev_kimenet)
+            FileOpen(fileszam_bemenet, Filenev, OpenMode.Input)
+            Z_iras = If(EOF(fileszam_bemenet), Nothing, LineInput(fileszam_bemenet))
+            Z_iras_ell = If(EOF(fileszam_bemenet), Nothing, LineInput(fileszam_bemenet))
+            While Not EOF(fileszam_bemenet)
+                Dim Z_iras_kov = LineInput(fileszam_bemenet)
                 ' A three-line window: a G01 cut, then a G00 Z lift, then a G00 X rapid that must
                 ' start the line. Such a lift is counted as found.
                 If (InStr(1, Z_iras, "G01 X", CompareMethod.Text) And InStr(1, Z_iras_ell, "G00 Z", CompareMethod.Text) And (InStr(1, Z_iras_kov, "G00 X", CompareMethod.Text) = 1)) Then
@@ -55,9 +55,9 @@ Public Class VBprog01
                         btrw.WriteLine(Z_iras_ell)
                         ' The line after the rapid is discarded, and the window restarts on the
                         ' two lines that follow it, as far as the file goes.
-                        If Not EOF(filenev_kimenet) Then Z_iras = LineInput(filenev_kimenet)
-                        Z_iras = If(EOF(filenev_kimenet), Nothing, LineInput(filenev_kimenet))
-                        Z_iras_ell = If(EOF(filenev_kimenet), Nothing, LineInput(filenev_kimenet))
+                        If Not EOF(fileszam_bemenet) Then Z_iras = LineInput(fileszam_bemenet)
+                        Z_iras = If(EOF(fileszam_bemenet), Nothing, LineInput(fileszam_bemenet))
+                        Z_iras_ell = If(EOF(fileszam_bemenet), Nothing, LineInput(fileszam_bemenet))
                         Sorok_Z_del = Sorok_Z_del + 1
                     Else
                         btrw.WriteLine(Z_iras)
@@ -76,7 +76,7 @@ Public Class VBprog01
             If Z_iras IsNot Nothing Then btrw.WriteLine(Z_iras)
             If Z_iras_ell IsNot Nothing Then btrw.WriteLine(Z_iras_ell)
 
-            FileClose(filenev_kimenet)
+            FileClose(fileszam_bemenet)
             btrw.Close()
             My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Asterisk)
         Else
