@@ -12,11 +12,11 @@ Public Class VBprog01
     Private Sub Olvasás_Click(sender As Object, e As EventArgs) Handles cmdOlvas.Click
         Dim szerszam As Double
         Dim Z_iras, Z_iras_ell As String
-        Dim btrw As StreamWriter
+        Dim kimenet As StreamWriter
         Dim fileszam_bemenet As Integer
         If My.Computer.FileSystem.FileExists(Filenev) Then
             fileszam_bemenet = FreeFile()
-            btrw = My.Computer.FileSystem.OpenTextFileWriter(Filenev_iras, False, New System.Text.UTF8Encoding(False))
+            kimenet = My.Computer.FileSystem.OpenTextFileWriter(Filenev_iras, False, New System.Text.UTF8Encoding(False))
             Sorok_Z = 0
             Sorok_Z_del = 0
 
@@ -48,11 +48,11 @@ Public Class VBprog01
                     ' Each axis is checked on its own against the diameter, so the zone is a
                     ' square. With 0.2, a move of 0.15 in X and 0.2 in Y is joined.
                     If D1x <= szerszam And D1y <= szerszam Then
-                        btrw.WriteLine(Z_iras)
+                        kimenet.WriteLine(Z_iras)
                         ' The rapid becomes a cutting move to the same point, so the tool stays
                         ' down. The Z lift is left out.
                         Z_iras_ell = "G01 X" & Mid(Z_iras_kov, 6, Len(Z_iras_kov) - 5)
-                        btrw.WriteLine(Z_iras_ell)
+                        kimenet.WriteLine(Z_iras_ell)
                         ' The line after the rapid is discarded, and the window restarts on the
                         ' two lines that follow it, as far as the file goes.
                         If Not EOF(fileszam_bemenet) Then Z_iras = LineInput(fileszam_bemenet)
@@ -60,12 +60,12 @@ Public Class VBprog01
                         Z_iras_ell = If(EOF(fileszam_bemenet), Nothing, LineInput(fileszam_bemenet))
                         Sorok_Z_del = Sorok_Z_del + 1
                     Else
-                        btrw.WriteLine(Z_iras)
+                        kimenet.WriteLine(Z_iras)
                         Z_iras = Z_iras_ell
                         Z_iras_ell = Z_iras_kov
                     End If
                 Else
-                    btrw.WriteLine(Z_iras)
+                    kimenet.WriteLine(Z_iras)
                     Z_iras = Z_iras_ell
                     Z_iras_ell = Z_iras_kov
                 End If
@@ -73,11 +73,11 @@ Public Class VBprog01
             End While
 
             ' The window still holds the lines that were never written, up to two.
-            If Z_iras IsNot Nothing Then btrw.WriteLine(Z_iras)
-            If Z_iras_ell IsNot Nothing Then btrw.WriteLine(Z_iras_ell)
+            If Z_iras IsNot Nothing Then kimenet.WriteLine(Z_iras)
+            If Z_iras_ell IsNot Nothing Then kimenet.WriteLine(Z_iras_ell)
 
             FileClose(fileszam_bemenet)
-            btrw.Close()
+            kimenet.Close()
             My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Asterisk)
         Else
             MsgBox("Nincs megadva file, vagy nem található!")
