@@ -51,11 +51,10 @@ Public Class VBprog01
                         kimenet.WriteLine(Z_iras)
                         ' The rapid becomes a cutting move to the same point, so the tool stays
                         ' down. The Z lift is left out.
-                        Z_iras_ell = "G01 X" & Mid(Z_iras_kov, 6, Len(Z_iras_kov) - 5)
-                        kimenet.WriteLine(Z_iras_ell)
+                        kimenet.WriteLine("G01 X" & Mid(Z_iras_kov, 6, Len(Z_iras_kov) - 5))
                         ' The line after the rapid is discarded, and the window restarts on the
                         ' two lines that follow it, as far as the file goes.
-                        If Not EOF(fileszam_bemenet) Then Z_iras = LineInput(fileszam_bemenet)
+                        If Not EOF(fileszam_bemenet) Then LineInput(fileszam_bemenet)
                         Z_iras = If(EOF(fileszam_bemenet), Nothing, LineInput(fileszam_bemenet))
                         Z_iras_ell = If(EOF(fileszam_bemenet), Nothing, LineInput(fileszam_bemenet))
                         Sorok_Z_del = Sorok_Z_del + 1
